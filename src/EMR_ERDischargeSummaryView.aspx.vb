@@ -23,8 +23,8 @@ Public Class EMR_ERDischargeSummaryView
             Dim objGen As New GenFunction
             objGen.CheckSession()
             LoadPreviousVisits()
-            txtFrom.Value = DateTime.Now.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
-            txtTo.Value = DateTime.Now.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            txtFrom.Value = DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+            txtTo.Value = DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
             hidOpnKey.Value = Request("VisitNo")
             hidVisitDate.Value = Request("VisitDate")
