@@ -10,6 +10,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()> _
 Public Class emr_erdischargesummaryview_aspx
     Inherits Global.EMR_ERDischargeSummaryView
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' Set once per application domain by the first instance. Later instances reuse the shared
