@@ -63,9 +63,9 @@ Public Class EMR_ERDischargeSummaryView
 
             For i As Integer = 0 To dtbl.Rows.Count - 1
                 Markup += "<tr>"
-                Markup += "<td>" & objCdbf.GetDateString(dtbl.Rows(i).Item("ENT_DATE"), "dd/MM/yyyy") & " <input type='hidden' id='hdnVisitKey' value='" & dtbl.Rows(i).Item("VSC_SLNO") & "'/> <input type='hidden' id='hdnVisitDate' value='" & dtbl.Rows(i).Item("VSD_DATE") & "'/>  </td>"
+                Markup += "<td>" & objCdbf.GetDateString(dtbl.Rows(i).Item("ENT_DATE"), "dd/MM/yyyy") & " <input type='hidden' id='hdnVisitKey' value='" & HttpUtility.HtmlEncode(dtbl.Rows(i).Item("VSC_SLNO")) & "'/> <input type='hidden' id='hdnVisitDate' value='" & HttpUtility.HtmlEncode(dtbl.Rows(i).Item("VSD_DATE")) & "'/>  </td>"
                 dtblDoc = objDocBll.GetDatatable(" A.DO_CODE='" & Replace(dtbl.Rows(i).Item("DO_CODE") & "", "'", "''") & "'", "", "", "")
-                Markup += "<td>" & dtblDoc.Rows(0).Item("SalutAlias") & " " & dtblDoc.Rows(0).Item("DocName") & "<input type='hidden' id='hdnDocCode' value='" & dtbl.Rows(i).Item("DO_CODE") & "' /> </td>"
+                Markup += "<td>" & HttpUtility.HtmlEncode(dtblDoc.Rows(0).Item("SalutAlias") & " " & dtblDoc.Rows(0).Item("DocName")) & "<input type='hidden' id='hdnDocCode' value='" & HttpUtility.HtmlEncode(dtbl.Rows(i).Item("DO_CODE")) & "' /> </td>"
                 Markup += "</tr>"
             Next
 

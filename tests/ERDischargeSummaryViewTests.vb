@@ -9,6 +9,8 @@ Public Class ERDischargeSummaryViewTests
     Public Sub ShowsLatestVisitItsDoctorAndAllVisitsOfTheHospital()
         Dim labelled As String = site.AddDoctor("Rao", "Consultant:")
         Dim plain As String = site.AddDoctor("Ito", Nothing)
+        Dim quoted As String = site.AddDoctor("O'Neil", Nothing)
+        site.AddSummary("V0", "P1", quoted, "2026-11-20 08:00:00", "Sprain")
         site.AddSummary("V1", "P1", labelled, "2026-12-01 10:00:00", "Wrist fracture")
         site.AddSummary("V2", "P1", plain, "2026-12-10 09:30:00", "Chest pain")
         site.AddSummary("V3", "P1", plain, "2026-12-11 09:30:00", "Elsewhere", "H-other")
@@ -22,6 +24,7 @@ Public Class ERDischargeSummaryViewTests
         Assert.Contains("value='V2'", html)
         Assert.DoesNotContain("value='V3'", html)
         Assert.Contains("value=""01/12/2026""", html)
+        Assert.Contains("Dr. O&#39;Neil<input type='hidden' id='hdnDocCode' value='" & quoted.Replace("'", "&#39;") & "' />", html)
         Assert.Contains("</html>", html)
 
         html = site.GetPage("DoCode=" & plain & "&Pt_No=P1").Content.ReadAsStringAsync().Result
