@@ -230,54 +230,29 @@ Public Class emr_erdischargesummaryview_aspx
     Private Sub __BuildControlTree(ByVal __ctrl As emr_erdischargesummaryview_aspx)
         ' Culture is set before any control is created, so culture-dependent setup runs under it.
         InitializeCulture()
-        Dim dateSpan As HtmlGenericControl = __BuildControlspnDate()
-        Dim toText As HtmlInputText
-        Dim treatmentFDateHidden, treatmentTDateHidden, opnKeyHidden, visitDateHidden, mhcodeHidden, printRightsHidden, statusHidden As HtmlInputHidden
-        Dim allergyDiv As HtmlGenericControl
-        Dim docSelEnableHidden As HtmlInputHidden
-        Dim docCaptionSpan, doctorSpan, visitDatesDiv, summaryOnLabel, fromLabel, summaryToLabel, toLabel As HtmlGenericControl
-        Dim fromText As HtmlInputText
         Dim parser As IParserAccessor = __ctrl
         ' The order of AddParsedSubObject calls fixes the Controls indexes used in
         ' __Render__control1. Index 0 is spnDate and index 18 is hdnDocSelEnable. Inserting or
         ' reordering a call here shifts every index after it.
-        parser.AddParsedSubObject(dateSpan)
-        docCaptionSpan = __BuildControlspnDocCaption()
-        parser.AddParsedSubObject(docCaptionSpan)
-        doctorSpan = __BuildControlspnDoctor()
-        parser.AddParsedSubObject(doctorSpan)
-        visitDatesDiv = __BuildControldivViewVisitDates()
-        parser.AddParsedSubObject(visitDatesDiv)
-        summaryOnLabel = __BuildControllblsummaryon()
-        parser.AddParsedSubObject(summaryOnLabel)
-        fromLabel = __BuildControllblFrom()
-        parser.AddParsedSubObject(fromLabel)
-        summaryToLabel = __BuildControllblsummaryTo()
-        parser.AddParsedSubObject(summaryToLabel)
-        toLabel = __BuildControllblTo()
-        parser.AddParsedSubObject(toLabel)
-        fromText = __BuildControltxtFrom()
-        parser.AddParsedSubObject(fromText)
-        toText = __BuildControltxtTo()
-        parser.AddParsedSubObject(toText)
-        treatmentFDateHidden = __BuildControlhidTreatmentFDate()
-        parser.AddParsedSubObject(treatmentFDateHidden)
-        treatmentTDateHidden = __BuildControlhidTreatmentTDate()
-        parser.AddParsedSubObject(treatmentTDateHidden)
-        opnKeyHidden = __BuildControlhidOpnKey()
-        parser.AddParsedSubObject(opnKeyHidden)
-        visitDateHidden = __BuildControlhidVisitDate()
-        parser.AddParsedSubObject(visitDateHidden)
-        mhcodeHidden = __BuildControlhidmhcode()
-        parser.AddParsedSubObject(mhcodeHidden)
-        printRightsHidden = __BuildControlhdnPrintRights()
-        parser.AddParsedSubObject(printRightsHidden)
-        statusHidden = __BuildControlhidStatus()
-        parser.AddParsedSubObject(statusHidden)
-        allergyDiv = __BuildControldivAllergy()
-        parser.AddParsedSubObject(allergyDiv)
-        docSelEnableHidden = __BuildControlhdnDocSelEnable()
-        parser.AddParsedSubObject(docSelEnableHidden)
+        parser.AddParsedSubObject(__BuildControlspnDate())
+        parser.AddParsedSubObject(__BuildControlspnDocCaption())
+        parser.AddParsedSubObject(__BuildControlspnDoctor())
+        parser.AddParsedSubObject(__BuildControldivViewVisitDates())
+        parser.AddParsedSubObject(__BuildControllblsummaryon())
+        parser.AddParsedSubObject(__BuildControllblFrom())
+        parser.AddParsedSubObject(__BuildControllblsummaryTo())
+        parser.AddParsedSubObject(__BuildControllblTo())
+        parser.AddParsedSubObject(__BuildControltxtFrom())
+        parser.AddParsedSubObject(__BuildControltxtTo())
+        parser.AddParsedSubObject(__BuildControlhidTreatmentFDate())
+        parser.AddParsedSubObject(__BuildControlhidTreatmentTDate())
+        parser.AddParsedSubObject(__BuildControlhidOpnKey())
+        parser.AddParsedSubObject(__BuildControlhidVisitDate())
+        parser.AddParsedSubObject(__BuildControlhidmhcode())
+        parser.AddParsedSubObject(__BuildControlhdnPrintRights())
+        parser.AddParsedSubObject(__BuildControlhidStatus())
+        parser.AddParsedSubObject(__BuildControldivAllergy())
+        parser.AddParsedSubObject(__BuildControlhdnDocSelEnable())
         ' The page renders only through this delegate. A child control appears only where the
         ' delegate renders it by index.
         __ctrl.SetRenderMethodDelegate(New RenderMethod(AddressOf __Render__control1))
