@@ -43,12 +43,12 @@ Public Class TestSite
     ''' </summary>
     Public Function AddDoctor(ByVal name As String, ByVal label As String) As String
         Dim code As String = HoCode & name
-        Dim unused = New ClassDbFunctions().GetDataTable("INSERT INTO DOCTOR VALUES (@p0, 'Dr.', @p1, @p2)", code, name, label)
+        Call New ClassDbFunctions().GetDataTable("INSERT INTO DOCTOR VALUES (@p0, 'Dr.', @p1, @p2)", code, name, label)
         Return code
     End Function
 
     Public Sub AddSummary(ByVal visit As String, ByVal ptNo As String, ByVal doCode As String, ByVal entDate As String, ByVal text As String, Optional ByVal hospital As String = Nothing)
-        Dim unused = New ClassDbFunctions().GetDataTable("INSERT INTO ER_DISCHARGE_SUMMARY VALUES (@p0, @p1, @p2, @p3, @p4, @p1, @p5)",
+        Call New ClassDbFunctions().GetDataTable("INSERT INTO ER_DISCHARGE_SUMMARY VALUES (@p0, @p1, @p2, @p3, @p4, @p1, @p5)",
             visit, entDate, ptNo, If(hospital, HoCode), doCode, text)
     End Sub
 End Class
